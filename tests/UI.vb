@@ -6,22 +6,22 @@ Imports System.Threading
 Public Module UI
     Public ReadOnly Home As String = Path.Combine(Path.GetTempPath, "MyDuplicateFileFinder.Tests." & Process.GetCurrentProcess.Id)
     Public ReadOnly SitePort As Integer = FreePort()
-    ' The window right after the start: title|folder|status|Timer_Update started|ALL shown. The
-    ' start then stops Timer_Update, so that no background check runs into the tests.
-    Private PRV_StartState As String
-
-    Public ReadOnly Property StartState As String
-        Get
-            If PRV_Form Is Nothing Then Start()
-            Return PRV_StartState
-        End Get
-    End Property
     Private PRV_Form As Form_Main
+    Private PRV_StartState As String
 
     Public ReadOnly Property Window As Form_Main
         Get
             If PRV_Form Is Nothing Then Start()
             Return PRV_Form
+        End Get
+    End Property
+
+    ' The window right after the start: title|folder|status|Timer_Update started|ALL shown. The
+    ' start then stops Timer_Update, so that no background check runs into the tests.
+    Public ReadOnly Property StartState As String
+        Get
+            If PRV_Form Is Nothing Then Start()
+            Return PRV_StartState
         End Get
     End Property
 
@@ -42,8 +42,11 @@ Public Module UI
         Loop
         PRV_StartState = Ask(Function() String.Join("|", PRV_Form.Text, PRV_Form.TextBox_DIR.Text, PRV_Form.Label_Status.Text, PRV_Form.Timer_Update.Enabled, PRV_Form.CheckBox_Debug_ALL.Visible))
         Act(Sub() PRV_Form.Timer_Update.Enabled = False)
-        ' The window is closed on its own thread before the runner ends, as a user closes it.
-        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() Act(Sub() PRV_Form.Close())
+        ' Before the runner ends, the window is closed on its own thread, as a user closes it.
+        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub()
+                                                             Act(Sub() PRV_Form.Close())
+                                                             Directory.Delete(Home, True)
+                                                         End Sub
     End Sub
 
     Public Sub Act(ByVal action As Action)
