@@ -16,10 +16,14 @@ Module Module_WEB
         End Get
     End Property
 
-    ' Asks a page of the site about this program and returns its text; throws when the site does
-    ' not answer.
+    ' The address of a page of the site about this program.
+    Private Function WEB_Page_URL(ByVal my_Page As String, Optional ByVal my_Query As String = "") As String
+        Return WEB_Site_URL & my_Page & "?software=" & PRG_KEY_WebName & "&version=" & PRG_Version & my_Query
+    End Function
+
+    ' Asks a page of the site and returns its text; throws when the site does not answer.
     Private Function WEB_Get(ByVal my_Page As String, Optional ByVal my_Query As String = "") As String
-        Dim req As Net.WebRequest = Net.WebRequest.Create(WEB_Site_URL & my_Page & "?software=" & PRG_KEY_WebName & "&version=" & PRG_Version & my_Query)
+        Dim req As Net.WebRequest = Net.WebRequest.Create(WEB_Page_URL(my_Page, my_Query))
         req.Timeout = 10000
         Using resp As Net.WebResponse = req.GetResponse, reader As New IO.StreamReader(resp.GetResponseStream)
             Return reader.ReadToEnd.Trim
@@ -51,7 +55,7 @@ Module Module_WEB
         If webVersion > New Version(PRG_Version) Then
             If my_MsgBox("A new version (" & webVersion.ToString & ") is available, download it now?", MessageBoxIcon.Question, True) = DialogResult.Yes Then
                 Try
-                    Process.Start(WEB_Site_URL & "download.aspx?software=" & PRG_KEY_WebName)
+                    Process.Start(WEB_Page_URL("download.aspx"))
                 Catch ex As Exception
                     Update_LOG("ERROR [WEB_CheckUpdate.Download] [" & ex.Message & "]", False, "", False)
                 End Try
