@@ -126,6 +126,9 @@ Public Class Form_Main
         Button_SCAN.Text = "WAIT"
         ListView_DUP.Items.Clear()
         ListView_Files.Items.Clear()
+        For Each ctl As Control In Panel_DUP.Controls.Cast(Of Control).ToArray
+            ctl.Dispose()
+        Next
         Panel_DUP.Controls.Clear()
 
         Label_Status.TextAlign = ContentAlignment.MiddleLeft
@@ -247,13 +250,8 @@ Public Class Form_Main
 
                         Dim cMD5 As String = Calculate_File_MD5(aFile, False)
 
-                        ' A hash result of "-" leaves the file out of every group and out of
-                        ' count_Tot.
+                        ' A hash result of "-" leaves the file out of every group.
                         If cMD5 <> "-" Then
-                            ' This counts each file hashed inside a shared size, not the number of
-                            ' groups.
-                            count_Tot += 1
-
                             ' The key is the size, then "|", then the hash, such as "1024|" plus
                             ' the hash text. Files with equal hashes but different sizes stay in
                             ' separate groups.
@@ -288,6 +286,8 @@ Public Class Form_Main
                 Update_Status("[ " & (HT_MD5.Count - cntr).ToString.PadLeft(Len(HT_MD5.Count), " ") & " - " & xProg & "% ] Finding DUP: " & arrSize(1))
 
                 arrF2 = itm.value
+                ' Only the files of a group of two or more are duplicated files.
+                If arrF2.Count > 1 Then count_Tot += arrF2.Count
 
                 If arrF2.Count > 1 Or (DEBUG_MODE And CheckBox_Debug_ALL.Visible And CheckBox_Debug_ALL.Checked) Then
 
@@ -377,6 +377,10 @@ Public Class Form_Main
 
         Me.Cursor = Cursors.WaitCursor
 
+        ' The old preview is disposed, and with it its picture.
+        For Each ctl As Control In Panel_DUP.Controls.Cast(Of Control).ToArray
+            ctl.Dispose()
+        Next
         Panel_DUP.Controls.Clear()
         ListView_Files.Items.Clear()
 
@@ -477,9 +481,10 @@ Public Class Form_Main
                         pictPreview.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
                         pictPreview.Cursor = Cursors.Hand
                         Panel_DUP.Controls.Add(pictPreview)
-                        ' A handler is attached to each new picture. The old picture is dropped by
-                        ' Controls.Clear when the selection changes.
+                        ' A handler is attached to each new picture. The picture is disposed with
+                        ' its box when the selection changes.
                         AddHandler pictPreview.MouseClick, AddressOf preview_PictureBox_Click
+                        AddHandler pictPreview.Disposed, Sub() img.Dispose()
 
                         Label_Preview.Text = "P r e v i e w   (click to zoom)"
                     End If

@@ -32,6 +32,7 @@ Module Module_Files
 
         Dim frmImage As New Form With {.Text = my_Title, .AutoScroll = True, .ClientSize = img.Size, .StartPosition = FormStartPosition.CenterScreen}
         frmImage.Controls.Add(New PictureBox With {.Image = img, .SizeMode = PictureBoxSizeMode.AutoSize})
+        AddHandler frmImage.FormClosed, Sub() img.Dispose()
         frmImage.Show()
     End Sub
 End Module

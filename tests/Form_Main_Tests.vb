@@ -44,8 +44,7 @@ Public Class Form_Main_Tests
         Dim cDir As String = MakeFolder("a.txt", "hello", "sub/deep/b.txt", "hello", "c.txt", "world", "d.txt", "other size")
 
         Assert.Equal({"5 txt 2"}, Scan(cDir))
-        ' The count is of the files hashed for a shared size.
-        Assert.Equal("Scan completed, 3 duplicated files found", Ask(Function() Window.Label_Status.Text))
+        Assert.Equal("Scan completed, 2 duplicated files found", Ask(Function() Window.Label_Status.Text))
         Assert.Contains("lastDir=" & cDir, File.ReadAllLines(Path.Combine(Home, "config", "MyDuplicateFileFinder", "settings.ini")))
     End Sub
 
@@ -94,8 +93,7 @@ Public Class Form_Main_Tests
 
     <Fact>
     Public Sub ClickOnThePreviewedPicture_ShowsItFullSize()
-        Dim cDir As String = MakeFolder()
-        Directory.CreateDirectory(cDir)
+        Dim cDir As String = MakeFolder("a.txt", "hello", "b.txt", "hello")
         Using bmp As New Bitmap(900, 700)
             bmp.Save(Path.Combine(cDir, "p1.png"), Imaging.ImageFormat.Png)
         End Using
@@ -110,6 +108,12 @@ Public Class Form_Main_Tests
         Dim zoom As Form = Ask(Function() Application.OpenForms.Cast(Of Form).First(Function(f) f.Text = Path.GetFileName(preview.Tag.ToString)))
         Assert.Equal(New Size(900, 700), Ask(Function() CType(zoom.Controls(0), PictureBox).Image.Size))
         Act(Sub() zoom.Close())
+
+        ' Opening another group disposes the preview and its picture.
+        Dim img As Image = Ask(Function() preview.Image)
+        OpenGroup("txt")
+        Assert.True(Ask(Function() preview.IsDisposed))
+        Assert.ThrowsAny(Of Exception)(Function() img.Width)
     End Sub
 
     <Fact>
