@@ -180,7 +180,7 @@ Public Class Form_Main
 
             Dim ht As Hashtable = New Hashtable
             Dim arrF2 As ArrayList
-            Dim xFile As Long
+            Dim fSize As Long
 
             Dim cntr As Integer = 0
 
@@ -205,17 +205,17 @@ Public Class Form_Main
 
                 Try
                     Dim fInfo As New IO.FileInfo(cFile)
-                    xFile = fInfo.Length
+                    fSize = fInfo.Length
 
                     arrF2 = New ArrayList
-                    If ht.ContainsKey(xFile) = True Then
-                        arrF2 = ht.Item(xFile)
+                    If ht.ContainsKey(fSize) = True Then
+                        arrF2 = ht.Item(fSize)
                     Else
-                        ht.Add(xFile, arrF2)
+                        ht.Add(fSize, arrF2)
                     End If
 
                     arrF2.Add(cFile)
-                    ht.Item(xFile) = arrF2
+                    ht.Item(fSize) = arrF2
                 Catch ex As Exception
                     Update_LOG("ERROR [Button_SCAN_Click.fileSize] [" & ex.Message & "]", False, "", False)
                 End Try
@@ -282,8 +282,8 @@ Public Class Form_Main
 
                 ' Index 0 is the size and index 1 is the hash. This depends on the key format
                 ' built during hashing.
-                Dim arrSize() As String = itm.key.ToString.Split("|")
-                Update_Status("[ " & (HT_MD5.Count - cntr).ToString.PadLeft(Len(HT_MD5.Count), " ") & " - " & xProg & "% ] Finding DUP: " & arrSize(1))
+                Dim arrKey() As String = itm.key.ToString.Split("|")
+                Update_Status("[ " & (HT_MD5.Count - cntr).ToString.PadLeft(Len(HT_MD5.Count), " ") & " - " & xProg & "% ] Finding DUP: " & arrKey(1))
 
                 arrF2 = itm.value
                 ' Only the files of a group of two or more are duplicated files.
@@ -300,14 +300,14 @@ Public Class Form_Main
                         ' The size gets no decimals and is padded to 15 characters, so it lines up
                         ' right in the Courier New column. If formatting fails, the raw text is
                         ' shown.
-                        itemx.Text = FormatNumber(arrSize(0), 0).PadLeft(15, " ")
+                        itemx.Text = FormatNumber(arrKey(0), 0).PadLeft(15, " ")
                     Catch ex As Exception
-                        itemx.Text = arrSize(0)
+                        itemx.Text = arrKey(0)
                     End Try
 
                     itemx.SubItems.Add(IO.Path.GetExtension(arrF2(0)).Replace(".", " "))
                     ' Any "==" in the hash text is removed for display only.
-                    itemx.SubItems.Add(arrSize(1).ToString.Replace("==", ""))
+                    itemx.SubItems.Add(arrKey(1).Replace("==", ""))
 
                     itemx.SubItems.Add(arrF2.Count)
                     ListView_DUP.Items.Add(itemx)
@@ -453,29 +453,29 @@ Public Class Form_Main
                         'carico qui la preview
 
                         Dim newH As Integer
-                        Dim newV As Integer
+                        Dim newW As Integer
 
                         ' Scale to the panel width first, and to its height if the result is too
                         ' tall. For a 1600x1200 image in a 320x180 panel: newH = 240, which is
-                        ' over 180, so newH = 180 and newV = 240.
-                        newV = Panel_DUP.Width
+                        ' over 180, so newH = 180 and newW = 240.
+                        newW = Panel_DUP.Width
                         newH = (Panel_DUP.Width * img.Height) / img.Width
 
                         Dim pictPreview As New PictureBox
 
                         If newH > Panel_DUP.Height Then
                             newH = Panel_DUP.Height
-                            newV = (img.Width * newH) / img.Height
+                            newW = (img.Width * newH) / img.Height
                         End If
 
                         pictPreview.Image = img
                         pictPreview.Tag = file_Preview
-                        pictPreview.Size = New Size(newV - 4, newH - 4)
+                        pictPreview.Size = New Size(newW - 4, newH - 4)
                         pictPreview.SizeMode = PictureBoxSizeMode.StretchImage
 
                         ' Centres the picture horizontally. With a width that fills the panel, the
                         ' offset is clamped to 1.
-                        Dim x_Start_Pos As Integer = (Panel_DUP.Width - newV - 4) / 2
+                        Dim x_Start_Pos As Integer = (Panel_DUP.Width - newW - 4) / 2
                         If x_Start_Pos <= 0 Then x_Start_Pos = 1
                         pictPreview.Location = New Point(x_Start_Pos, 1)
                         pictPreview.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
