@@ -1,4 +1,4 @@
-' The window's own jobs, driven as a user drives them. They share the one window of the program.
+' The window, driven as a user drives it. The tests share the one window of the program.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Class Form_Main_Tests

@@ -1,4 +1,4 @@
-' The jobs that talk to the maker's site, against the stand-in site of stubs/WebSite.
+' What the program asks of its maker's site, against the stand-in site of stubs/WebSite.
 Public Class WEB_Tests
     <Fact>
     Public Sub CheckForNewVersions_OffersANewerOneOrSaysUpToDate()
